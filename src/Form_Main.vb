@@ -115,6 +115,9 @@ Public Class Form_Main
             ' Verifying startup status
             AutoStartup_Verify(TSM_Autostart)
 
+            ' Verifying lock status
+            TSM_Lock.Checked = (Config_Read("lockPosition", "", False) = "Y")
+
             ' Checking MD5 status
             WEB_Verify_MD5_EXE()
 
@@ -531,11 +534,11 @@ Public Class Form_Main
         Dim PTR_ICON As Image
         Dim PRC_NUM As Integer
 
-        ' The menu item's Tag holds the list length ("20", "30" or "40"), and PRC_NUM is one more
-        ' than it.
+        ' The menu item's Tag holds the list length ("20", "30" or "40"), and PRC_NUM is that
+        ' length.
         Try
             ' Number of processes to show
-            PRC_NUM = Convert.ToInt16(sender.tag) + 1
+            PRC_NUM = Convert.ToInt16(sender.tag)
 
             ' Clear
             ITEM_MENU = DirectCast(sender, ToolStripMenuItem)
@@ -644,7 +647,7 @@ Public Class Form_Main
             ' Getting last X processes?
             ITEM_MENU.DropDownItems.Clear()
             ' Walks the sorted sums from the largest down. For example, Tag "20" gives indices
-            ' Count-1 to Count-21. With fewer entries, the check below leaves the sub once the
+            ' Count-1 to Count-20. With fewer entries, the check below leaves the sub once the
             ' index drops below 0.
             For ITEM_COUNT = ARR_LIST.Count - 1 To ARR_LIST.Count - PRC_NUM Step -1
 
