@@ -112,6 +112,8 @@ Public Module Module_Global
     Public Sub Hide_Form(ByVal my_Form As Form)
 
         my_Form.Hide()
+        ' While loading, Show makes the form visible again once Load returns: hide it after that
+        If PRG_Loading = True Then my_Form.BeginInvoke(New MethodInvoker(AddressOf my_Form.Hide))
 
     End Sub
 
