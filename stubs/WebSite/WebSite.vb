@@ -7,6 +7,7 @@
 Public Module WebSite
     Public WEB_Version As String                            ' Newest version served
     Public WEB_File As String                               ' Build file whose MD5 is published
+    Public WEB_Out As TextWriter = Console.Out              ' Where hits are printed
 
     Public Sub Main(ByVal args() As String)
         Dim LISTENER As New HttpListener
@@ -15,13 +16,13 @@ Public Module WebSite
         WEB_File = args(2)
         LISTENER.Prefixes.Add("http://127.0.0.1:" & args(0) & "/")
         LISTENER.Start()
-        Console.WriteLine("Web site stand-in on http://127.0.0.1:" & args(0) & "/")
+        WEB_Out.WriteLine("Web site stand-in on http://127.0.0.1:" & args(0) & "/")
 
         Do
             Dim CTX As HttpListenerContext = LISTENER.GetContext()
             Dim ANSWER As String = "OK"
 
-            Console.WriteLine(CTX.Request.Url.PathAndQuery)
+            WEB_Out.WriteLine(CTX.Request.Url.PathAndQuery)
             Select Case CTX.Request.Url.AbsolutePath
                 Case "/version.txt"
                     ANSWER = WEB_Version
