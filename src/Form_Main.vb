@@ -40,6 +40,10 @@ Public Class Form_Main
         ' Loading status
         PRG_Loading = True
 
+        ' Mono's NotifyIcon doesn't join the container it is given: added here, it is disposed
+        ' and taken off the tray with the form, not finalized after the display is closed.
+        components.Add(NotifyIcon_RAM)
+
         ' Check PRG paths
         Init_PRG_Data(Application.ExecutablePath)
 
