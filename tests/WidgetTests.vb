@@ -23,6 +23,23 @@ Public Class WidgetTests
     End Sub
 
     <Fact>
+    Public Sub Start_EndsWhenItCannotWriteItsFiles()
+        Run(Sub()
+                Directory.CreateDirectory(PRG_Config)
+                Try
+                    Dim DIALOGS As List(Of String) = Answer(DialogResult.OK)
+                    Dim FRM As Form_Main = Start()
+
+                    Assert.Single(DIALOGS)
+                    Assert.False(FRM.Timer_RAM.Enabled)
+                    Assert.True(FRM.IsDisposed)
+                Finally
+                    Directory.Delete(PRG_Config)
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RamReading_ShowsFreeMegabytesBarAndTrayText()
         Run(Sub()
                 Dim FRM As Form_Main = Start()
