@@ -52,7 +52,8 @@ Public Class WidgetTests
                 Assert.Equal(PRG_Title, TIP(0))
                 Assert.Equal("Free RAM: " & FRM.Label_Physical_Free.Text & " (" & PERCENT & "%)", TIP(1))
                 Assert.Equal(CInt((100 - PERCENT) * 102 / 100), FRM.Label_Bar_Used.Width)
-                Assert.NotNull(FRM.NotifyIcon_RAM.Icon)
+                Dim ICONS() As Icon = GetType(Form_Main).GetField("PRV_IconsGFX", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(FRM)
+                Assert.Same(ICONS(16 - CInt(Math.Floor(PERCENT / 6.25))), FRM.NotifyIcon_RAM.Icon)
             End Sub)
     End Sub
 
