@@ -17,6 +17,9 @@ Friend Module Widget
 
         If SITE_STARTED = False Then
             SITE_STARTED = True
+            ' Under Mono the display is opened first: with the listener started before it, the first
+            ' XOpenDisplay failed about one run in two
+            Application.DoEvents()
             WebSite.WebSite.WEB_Out = TextWriter.Synchronized(HITS)
             Dim SERVER As New Threading.Thread(Sub() WebSite.WebSite.Main({"18321", my_Version, WebSite.WebSite.WEB_File}))
             SERVER.IsBackground = True
