@@ -429,11 +429,11 @@ Public Class Form_Main
         VAL_Y = Cursor.Position.Y - PRV_DeltaY
 
         ' Verify monitors
-        If VAL_X < 0 Then
-            ' X never goes below 0 on any monitor setup.
-            VAL_X = 0
+        If VAL_X < System.Windows.Forms.SystemInformation.VirtualScreen.Left Then
+            ' X never goes left of the leftmost monitor, which is 0 with one monitor.
+            VAL_X = System.Windows.Forms.SystemInformation.VirtualScreen.Left
         ElseIf System.Windows.Forms.Screen.AllScreens.Length = 1 And (VAL_X + Me.Width) > System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width Then
-            VAL_X = (System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width - Me.Width)
+            VAL_X = (System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - Me.Width)
         End If
 
         If VAL_Y < 0 Then
@@ -546,6 +546,10 @@ Public Class Form_Main
 
             ' Clear
             ITEM_MENU = DirectCast(sender, ToolStripMenuItem)
+            ' The icons of the last list are released before its items are dropped.
+            For Each ITEM_OLD As ToolStripItem In ITEM_MENU.DropDownItems
+                If ITEM_OLD.Image IsNot Nothing Then ITEM_OLD.Image.Dispose()
+            Next
             ITEM_MENU.DropDownItems.Clear()
 
             ' Temp load
@@ -643,7 +647,9 @@ Public Class Form_Main
             Try
                 ' The application's own icon is the fallback. If extraction fails it stays Nothing
                 ' and those entries show no image.
-                SYS_ICON_DEFAULT = Icon.ExtractAssociatedIcon(Application.ExecutablePath).ToBitmap
+                Using SYS_ICON As Icon = Icon.ExtractAssociatedIcon(Application.ExecutablePath)
+                    SYS_ICON_DEFAULT = SYS_ICON.ToBitmap
+                End Using
             Catch ex As Exception
                 SYS_ICON_DEFAULT = Nothing
             End Try
@@ -671,7 +677,9 @@ Public Class Form_Main
                     If ARR_PATH(ITEM_SPL(1)) = "-" Then
                         PTR_ICON = SYS_ICON_DEFAULT
                     ElseIf File.Exists(CStr(ARR_PATH(ITEM_SPL(1)))) = True Then
-                        PTR_ICON = System.Drawing.Icon.ExtractAssociatedIcon(CStr(ARR_PATH(ITEM_SPL(1)))).ToBitmap
+                        Using SYS_ICON As Icon = System.Drawing.Icon.ExtractAssociatedIcon(CStr(ARR_PATH(ITEM_SPL(1))))
+                            PTR_ICON = SYS_ICON.ToBitmap
+                        End Using
                     Else
                         PTR_ICON = SYS_ICON_DEFAULT
                     End If
