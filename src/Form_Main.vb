@@ -171,7 +171,7 @@ Public Class Form_Main
     ' Update timer
     Private Sub Timer_Update_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Update.Tick
         Dim T_ENABLED As Boolean                            ' Timer status
-        Dim TMP_NV As Boolean
+        Dim TMP_Donate_Before As Boolean
 
         ' Enabled is cleared first and only set again at the end, so an exception inside this
         ' block leaves the update timer stopped.
@@ -201,13 +201,13 @@ Public Class Form_Main
                         ' Donate_Set only runs when the check changed PRG_Donate, so the form is
                         ' not resized on every pass.
                         If PRG_Donate_Last_State = "E" Or PRG_Donate_Last_State = "" Then
-                            TMP_NV = PRG_Donate
+                            TMP_Donate_Before = PRG_Donate
 
                             ' Check donate
                             Donate_Check(PRG_Donate_Days)
 
                             ' Set image
-                            If Not TMP_NV = PRG_Donate Then
+                            If Not TMP_Donate_Before = PRG_Donate Then
                                 Donate_Set()
                             End If
 
@@ -524,7 +524,7 @@ Public Class Form_Main
     End Sub
 
     ' Menu of processes (used memory)
-    Private Sub TSM_Process_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSM_Process.DropDownOpening, TSM_Process_30.DropDownOpening, TSM_Process_40.DropDownOpening
+    Private Sub TSM_Process_DropDownOpening(ByVal sender As Object, ByVal e As EventArgs) Handles TSM_Process.DropDownOpening, TSM_Process_30.DropDownOpening, TSM_Process_40.DropDownOpening
         Dim ITEM_LOAD As ToolStripMenuItem
         Dim PRC_LIST As Process()
         Dim ARR_LIST As ArrayList
@@ -620,7 +620,7 @@ Public Class Form_Main
 
                 Catch ex As Exception
                     ' A bad line is logged and skipped, and the rest of the list is still summed.
-                    Update_LOG("ERROR [TSM_Process_Click (" & ITEM_LINE & ")] [" & ex.Message & "]", False, "", False)
+                    Update_LOG("ERROR [TSM_Process_DropDownOpening (" & ITEM_LINE & ")] [" & ex.Message & "]", False, "", False)
                 End Try
 
             Next
@@ -704,7 +704,7 @@ Public Class Form_Main
         Catch ex As Exception
 
             ' Error
-            Update_LOG("ERROR [TSM_Process_Click] [" & ex.Message & "]", False, "", False)
+            Update_LOG("ERROR [TSM_Process_DropDownOpening] [" & ex.Message & "]", False, "", False)
 
             ' Show menu item with error
             Dim MENU_NEW As New ToolStripMenuItem
