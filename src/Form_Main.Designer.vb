@@ -71,7 +71,7 @@ Partial Class Form_Main
         'CMS_RAM
         '
         Me.CMS_RAM.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TSM_Process, Me.TSM_Process_30, Me.TSM_Process_40, Me.TSM_ProcessInfo, Me.ToolStripSeparator1, Me.TSM_Lock, Me.TSM_Hide, Me.TSM_Autostart, Me.ToolStripSeparator3, Me.TSM_Update, Me.ToolStripSeparator2, Me.TSM_Donate, Me.TSM_About, Me.TSM_Exit})
-        Me.CMS_RAM.Name = "CMS_HDD"
+        Me.CMS_RAM.Name = "CMS_RAM"
         Me.CMS_RAM.Size = New System.Drawing.Size(255, 264)
         '
         'TSM_Process
