@@ -73,7 +73,7 @@ Public Class Form_Main
             Label_Bar_Free.Location = Label_Bar_Used.Location
 
             ' Bar graph maximum size
-            PRV_BarGFX_Max = CInt(Label_Bar_Free.Width)
+            PRV_BarGFX_Max = Label_Bar_Free.Width
 
             ' Getting total RAM (MB)
             PRV_RAM_Total = CInt(Math.Floor(My.Computer.Info.TotalPhysicalMemory / 1024 / 1024))
@@ -160,10 +160,10 @@ Public Class Form_Main
             ' Height 22 cuts the form off just above PB_PayPal, which starts at y 22. Height 41
             ' leaves room for its 18-pixel height.
             PB_PayPal.Visible = False
-            Me.Size = New Point(FRM_Width, 22)
+            Me.Size = New Size(FRM_Width, 22)
         Else
             PB_PayPal.Visible = True
-            Me.Size = New Point(FRM_Width, 41)
+            Me.Size = New Size(FRM_Width, 41)
         End If
 
     End Sub
@@ -288,14 +288,14 @@ Public Class Form_Main
             Label_Physical_Free.Text = FormatNumber(VAL_Free_MB, 0) & " MB"
 
             ' Refresh percent bar
-            Label_Bar_Used.Size = New Point(CInt((100 - VAL_Free_Percent) * PRV_BarGFX_Max / 100), 5)
+            Label_Bar_Used.Size = New Size(CInt((100 - VAL_Free_Percent) * PRV_BarGFX_Max / 100), 5)
 
             ' NotifyIcon TEXT
             Try
                 ' The NotifyIcon tooltip text is limited to 63 characters in .NET Framework and
                 ' throws if longer. Cutting to 60 stays under that, and the inner Try keeps a
                 ' failure from marking the reading as an error.
-                NotifyIcon_RAM.Text = Strings.Left(PRG_Title & vbNewLine & "Free RAM: " & Label_Physical_Free.Text & " (" & CStr(VAL_Free_Percent) & "%)", 60)
+                NotifyIcon_RAM.Text = Strings.Left(PRG_Title & vbNewLine & "Free RAM: " & Label_Physical_Free.Text & " (" & VAL_Free_Percent & "%)", 60)
             Catch ex As Exception
 
             End Try
@@ -440,7 +440,7 @@ Public Class Form_Main
             ' The vertical clamp applies on every monitor setup, unlike the right-edge clamp.
             VAL_Y = 0
         ElseIf (VAL_Y + Me.Height) > System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height Then
-            VAL_Y = CInt(System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height)
+            VAL_Y = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height
         End If
 
         ' Moving form
@@ -684,10 +684,7 @@ Public Class Form_Main
                         PTR_ICON = SYS_ICON_DEFAULT
                     End If
                 Catch ex As Exception
-                    Try
-                        PTR_ICON = SYS_ICON_DEFAULT
-                    Catch
-                    End Try
+                    PTR_ICON = SYS_ICON_DEFAULT
                 End Try
 
                 ' New item
